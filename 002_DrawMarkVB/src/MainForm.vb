@@ -322,7 +322,7 @@ Public Partial Class MainForm
         mark.Location = pt
         If checkSysIcon.Checked = True Then
             mark.IsUseSysIcon = True
-            mark.SystemIcon = CType(IIf(radioBtnPinRed.Checked, SysIcon.Blue, SysIcon.Red), SysIcon)
+            mark.SystemIcon = CType(IIf(radioBtnPinRed.Checked, SysIcon.Red, SysIcon.White), SysIcon)
         Else
             mark.IsUseSysIcon = False
             ' The selected index is cast straight to MarkImageDrawType, so the order of the items

@@ -106,7 +106,7 @@ Public Class MainForm
 
         ' Example for 40.75: d = 40, m = Int(0.75 * 60) = 45, s = (45 - 45) * 60 = 0. The minutes
         ' and seconds come from the magnitude only, so the sign rides on d.
-        d = Int(degree)
+        d = Fix(degree)
         m = Int((Math.Abs(degree) - Math.Abs(d)) * 60)
         s = ((Math.Abs(degree) - Math.Abs(d)) * 60 - m) * 60
 

@@ -97,7 +97,7 @@ Public Class MainForm
     ''' gives d=40, m=Int(42.168)=42 and s=10.08.
     ''' </summary>
     Private Sub GetDMSValueFromDegree(ByVal degree As Double, ByRef d As Double, ByRef m As Double, ByRef s As Double)
-        d = Int(degree)
+        d = Fix(degree)
         m = Int((Math.Abs(degree) - Math.Abs(d)) * 60)
         s = ((Math.Abs(degree) - Math.Abs(d)) * 60 - m) * 60
     End Sub

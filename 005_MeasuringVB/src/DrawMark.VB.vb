@@ -83,10 +83,9 @@ Partial Public Class MainForm
     Private Sub DrawSelPolyline(ByVal bRubber As Boolean, ByVal pList As List(Of Point))
         Dim hPen As IntPtr = IntPtr.Zero
         Dim hPenOld As IntPtr = IntPtr.Zero
+        Dim graphics As Graphics = panelMapView.CreateGraphics()
+        Dim hdc As IntPtr = graphics.GetHdc()
         Try
-            Dim graphics As Graphics = panelMapView.CreateGraphics()
-            Dim hdc As IntPtr = graphics.GetHdc()
-
             If bRubber Then
                 Dim R2 As Integer = SetROP2(hdc, R2_XORPEN)
             End If
@@ -104,10 +103,12 @@ Partial Public Class MainForm
 
             DrawPolyline(hdc, pl)
 
-            graphics.ReleaseHdc(hdc)
-
         Catch exc As Exception
             Console.WriteLine(exc.Message)
+        Finally
+            ' The device context goes back even when a gdi32 call fails: one left out makes the
+            ' Graphics fail when it is finalized, which ends the program.
+            graphics.ReleaseHdc(hdc)
         End Try
 
     End Sub
@@ -116,10 +117,9 @@ Partial Public Class MainForm
         Dim hPen As IntPtr = IntPtr.Zero
         Dim hPenOld As IntPtr = IntPtr.Zero
 
+        Dim graphics As Graphics = panelMapView.CreateGraphics()
+        Dim hdc As IntPtr = graphics.GetHdc()
         Try
-            Dim graphics As Graphics = panelMapView.CreateGraphics()
-            Dim hdc As IntPtr = graphics.GetHdc()
-
             If bRubber Then
                 Dim R2 As Integer = SetROP2(hdc, R2_XORPEN)
             End If
@@ -140,11 +140,12 @@ Partial Public Class MainForm
 
             DrawPolyline(hdc, pl)
 
-            graphics.ReleaseHdc(hdc)
-
         Catch exc As Exception
             Console.WriteLine(exc.Message)
-
+        Finally
+            ' The device context goes back even when a gdi32 call fails: one left out makes the
+            ' Graphics fail when it is finalized, which ends the program.
+            graphics.ReleaseHdc(hdc)
         End Try
     End Sub
 
@@ -215,7 +216,7 @@ Partial Public Class MainForm
     ''' = 10.08.
     ''' </summary>
     Private Sub GetDMSValueFromDegree(ByVal degree As Double, ByRef d As Double, ByRef m As Double, ByRef s As Double)
-        d = Int(degree)
+        d = Fix(degree)
         m = Int((Math.Abs(CDbl(degree)) - Math.Abs(CDbl(d))) * 60)
         s = ((Math.Abs(CDbl(degree)) - Math.Abs(CDbl(d))) * 60 - CDbl(m)) * 60
     End Sub
