@@ -79,8 +79,13 @@ Friend Module FormDriver
         Return CStr(messageBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(messageBox))
     End Function
 
-    ''' <summary>Types a file's path into an open-file dialog and presses Open.</summary>
+    ''' <summary>
+    ''' Types a file's path into an open-file dialog and presses Open. Mono's dialog makes thumbnails
+    ''' of the pictures in the folder it opens on a thread that fails when the dialog has closed before
+    ''' it is done, so the dialog is first given a moment for them.
+    ''' </summary>
     Public Sub PickFile(ByVal dialog As Form, ByVal path As String)
+        Pump(1000)
         Dim label As Label = dialog.Controls.OfType(Of Label)().First(Function(l) l.Text = "File name:")
         dialog.Controls.OfType(Of ComboBox)().OrderBy(Function(c) Math.Abs(c.Top - label.Top)).First().Text = path
         Press(dialog, "Open")
@@ -123,9 +128,8 @@ Friend Module FormDriver
         Return picture
     End Function
 
+    ''' <summary>A new empty folder under the temp folder.</summary>
     Public Function NewFolder() As String
-        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "maptest-" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(folder)
-        Return folder
+        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "maptest-" & Guid.NewGuid().ToString("N"))).FullName
     End Function
 End Module

@@ -104,12 +104,23 @@ namespace DrawMark.Tests
             return (string)messageBox.GetType().GetField("msgbox_text", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(messageBox);
         }
 
-        /// <summary>Types a file's path into an open-file dialog and presses Open.</summary>
+        /// <summary>
+        /// Types a file's path into an open-file dialog and presses Open. Mono's dialog makes
+        /// thumbnails of the pictures in the folder it opens on a thread that fails when the dialog
+        /// has closed before it is done, so the dialog is first given a moment for them.
+        /// </summary>
         public static void PickFile(Form dialog, string path)
         {
+            Pump(1000);
             Label label = dialog.Controls.OfType<Label>().First(l => l.Text == "File name:");
             dialog.Controls.OfType<ComboBox>().OrderBy(c => Math.Abs(c.Top - label.Top)).First().Text = path;
             Press(dialog, "Open");
+        }
+
+        /// <summary>A new empty folder under the temp folder.</summary>
+        public static string NewFolder()
+        {
+            return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "maptest-" + Guid.NewGuid().ToString("N"))).FullName;
         }
 
         /// <summary>The address that the browser's stand-in was asked to open by click.</summary>

@@ -207,7 +207,7 @@ namespace DrawMark.Tests
         [Fact]
         public void AddDrawsThePickedPictureAnchoredAsChosen()
         {
-            string file = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") + ".bmp");
+            string file = Path.Combine(FormDriver.NewFolder(), "mark.bmp");
             using (Bitmap picture = new Bitmap(16, 16))
             {
                 using (Graphics g = Graphics.FromImage(picture))

@@ -123,7 +123,7 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub AddDrawsThePickedPictureAnchoredAsChosen()
-        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".bmp")
+        Dim file As String = IO.Path.Combine(FormDriver.NewFolder(), "mark.bmp")
         Using picture As New Bitmap(16, 16)
             Using g As Graphics = Graphics.FromImage(picture)
                 g.Clear(Color.Magenta)
