@@ -21,6 +21,11 @@ Public MustInherit Class MainFormTestBase(Of TForm As {Form, New})
         FormDriver.Pump()
     End Sub
 
+    Protected Sub Choose(ByVal radio As String)
+        FindControl(Of RadioButton)(radio).PerformClick()
+        FormDriver.Pump()
+    End Sub
+
     Protected Function Field(ByVal name As String) As Double
         Return Double.Parse(FindControl(Of TextBox)(name).Text)
     End Function

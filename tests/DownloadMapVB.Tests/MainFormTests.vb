@@ -45,14 +45,12 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub DegreesAndDmsCarryTheAreaOverBothWays()
-        FindControl(Of RadioButton)("radioDMS").PerformClick()
-        FormDriver.Pump()
+        Choose("radioDMS")
         Assert.Equal(New String() {"-74", "15", "0"}, {"txtLTLonD", "txtLTLonM", "txtLTLonS"}.Select(Function(name) FindControl(Of TextBox)(name).Text))
         Assert.Equal(New String() {"40", "45", "0"}, {"txtLTLatD", "txtLTLatM", "txtLTLatS"}.Select(Function(name) FindControl(Of TextBox)(name).Text))
 
         FindControl(Of TextBox)("txtRBLatM").Text = "30"
-        FindControl(Of RadioButton)("radioDegree").PerformClick()
-        FormDriver.Pump()
+        Choose("radioDegree")
         AssertDegrees(-74.25, 40.75, -74.0, 40.5)
     End Sub
 

@@ -72,8 +72,7 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub DegreesAndDmsCarryTheAreaOverBothWays()
-        FindControl(Of RadioButton)("radioDMS").PerformClick()
-        FormDriver.Pump()
+        Choose("radioDMS")
         Assert.Equal("-74", FindControl(Of TextBox)("txtLTLonD").Text)
         Assert.Equal("14", FindControl(Of TextBox)("txtLTLonM").Text)
         Assert.Equal(0.96, Field("txtLTLonS"), 6)
@@ -83,8 +82,7 @@ Public Class MainFormTests
 
         FindControl(Of TextBox)("txtRBLonM").Text = "0"
         FindControl(Of TextBox)("txtRBLonS").Text = "0"
-        FindControl(Of RadioButton)("radioDegree").PerformClick()
-        FormDriver.Pump()
+        Choose("radioDegree")
         AssertDegrees(-74.2336, 40.7028, -74.0, 40.7008)
     End Sub
 

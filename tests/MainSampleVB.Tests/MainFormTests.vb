@@ -38,15 +38,13 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub DegreesAndDmsCarryTheAreaOverBothWays()
-        FindControl(Of RadioButton)("radioDMS").PerformClick()
-        FormDriver.Pump()
+        Choose("radioDMS")
         Assert.Equal("-74", FindControl(Of TextBox)("txtRBLonD").Text)
         Assert.Equal("0", FindControl(Of TextBox)("txtRBLonM").Text)
         Assert.Equal(12.96, Double.Parse(FindControl(Of TextBox)("txtRBLonS").Text), 6)
 
         FindControl(Of TextBox)("txtRBLonS").Text = "0"
-        FindControl(Of RadioButton)("radioDegree").PerformClick()
-        FormDriver.Pump()
+        Choose("radioDegree")
         AssertDegrees(-74.2336, 40.7028, -74.0, 40.7008)
     End Sub
 

@@ -43,13 +43,11 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub DegreesAndDmsCarryTheAreaOverBothWays()
-        FindControl(Of RadioButton)("radioDMS").PerformClick()
-        FormDriver.Pump()
+        Choose("radioDMS")
         Assert.Equal(New String() {"-74", "14", "40", "42"}, {"txtLTLonD", "txtLTLonM", "txtLTLatD", "txtLTLatM"}.Select(Function(name) FindControl(Of TextBox)(name).Text))
 
         FindControl(Of TextBox)("txtLTLatD").Text = "41"
-        FindControl(Of RadioButton)("radioDegree").PerformClick()
-        FormDriver.Pump()
+        Choose("radioDegree")
         AssertDegrees(-74.2336, 41.7028, -74.0036, 40.7008)
     End Sub
 
