@@ -32,7 +32,12 @@ Public MustInherit Class MainFormTestBase(Of TForm As {Form, New})
 
     ''' <summary>The area's fields as they read.</summary>
     Protected Function Area() As String()
-        Return AreaFields.Select(Function(name) FindControl(Of TextBox)(name).Text).ToArray()
+        Return Texts(AreaFields)
+    End Function
+
+    ''' <summary>What these fields read.</summary>
+    Protected Function Texts(ByVal ParamArray names As String()) As String()
+        Return names.Select(Function(name) FindControl(Of TextBox)(name).Text).ToArray()
     End Function
 
     ''' <summary>The area's fields in degrees.</summary>

@@ -571,13 +571,12 @@ namespace DrawMark
         /// <returns>角度值</returns>
         private double GetDegreeValueFromDMS(double d, double m, double s)
         {
-            // The sign is taken from the degrees alone and minutes and seconds are added to the
-            // magnitude. Example: (-74, 14, 0.96) gives -(74 + 14/60 + 0.96/3600) ≈ -74.2336. With
-            // d = 0 the result is always positive, which pairs with the loss of sign in
-            // GetDMSValueFromDMS's reverse for values between -1 and 0.
-            if (d < 0)
+            // A sign on any field makes the whole value negative, built from the magnitudes.
+            // Example: (-74, 14, 0.96) gives -(74 + 14/60 + 0.96/3600) ≈ -74.2336, and (0, -30, 0)
+            // gives -0.5.
+            if (d < 0 || m < 0 || s < 0)
             {
-                return -(System.Math.Abs(d) + m / 60 + s / 3600);
+                return -(System.Math.Abs(d) + System.Math.Abs(m) / 60 + System.Math.Abs(s) / 3600);
             }
             else
             {
@@ -591,12 +590,19 @@ namespace DrawMark
         private void GetDMSValueFromDegree(double degree, out double d, out double m, out double s)
         {
             // Truncation toward zero keeps the sign on the degrees, and minutes and seconds come
-            // from the absolute remainder, so they are never negative. Example: -74.2336 gives d =
-            // -74, m = 14 and s ≈ 0.96. A value between -1 and 0 gives d = 0, so its sign does not
-            // survive into the DMS fields.
+            // from the absolute remainder. Example: -74.2336 gives d = -74, m = 14 and s ≈ 0.96.
+            // When d is 0, the sign rides on the first field that is not 0: -0.5 gives 0, -30, 0.
             d = (int)degree;
             m = (int)((System.Math.Abs(degree) - System.Math.Abs(d)) * 60);
             s = (((System.Math.Abs(degree) - System.Math.Abs(d)) * 60) - m) * 60;
+            if (d == 0 && degree < 0 && m != 0)
+            {
+                m = -m;
+            }
+            else if (d == 0 && degree < 0)
+            {
+                s = -s;
+            }
         }
     }
 }

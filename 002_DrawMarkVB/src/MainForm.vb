@@ -78,12 +78,18 @@ Public Partial Class MainForm
                                       ByRef d As Double,
                                       ByRef m As Double,
                                       ByRef s As Double)
-        ' Fix truncates toward zero, so only d carries the sign and m and s come from the absolute
+        ' Fix truncates toward zero, so d carries the sign and m and s come from the absolute
         ' fraction. For example, -74.2336 gives d = -74, m = 14 (0.2336 * 60 = 14.016) and s =
-        ' 0.96 (0.016 * 60).
+        ' 0.96 (0.016 * 60). When d is 0, the sign rides on the first of m and s that is not 0:
+        ' -0.5 gives 0, -30, 0.
         d = Fix(degree)
         m = Int((Math.Abs(degree) - Math.Abs(d)) * 60)
         s = ((Math.Abs(degree) - Math.Abs(d)) * 60 - m) * 60
+        If d = 0 And degree < 0 And m <> 0 Then
+            m = -m
+        ElseIf d = 0 And degree < 0 Then
+            s = -s
+        End If
     End Sub
     ''' <summary>
     ''' This returns Nothing if any visible box fails Double.Parse under the current culture.
@@ -124,10 +130,11 @@ Public Partial Class MainForm
         Return rect
     End Function
     Private Function GetDegreeValueFromDMS(ByVal d As Double, ByVal m As Double, ByVal s As Double) As Double
-        ' The sign is taken from d alone, and m and s add to its magnitude. For example, -74, 14,
-        ' 0.96 gives -(74 + 0.23333 + 0.00027) = -74.2336.
-        If d < 0 Then
-            Return -(Math.Abs(d) + CDbl(m) / 60 + CDbl(s) / 3600)
+        ' A sign on any of d, m and s makes the value negative, built from their magnitudes. For
+        ' example, -74, 14, 0.96 gives -(74 + 0.23333 + 0.00027) = -74.2336, and 0, -30, 0 gives
+        ' -0.5.
+        If d < 0 Or m < 0 Or s < 0 Then
+            Return -(Math.Abs(d) + Math.Abs(m) / 60 + Math.Abs(s) / 3600)
         Else
             Return (d + CDbl(m) / 60 + CDbl(s) / 3600)
         End If

@@ -105,10 +105,16 @@ Public Class MainForm
         ByRef d As Double, ByRef m As Double, ByRef s As Double)
 
         ' Example for 40.75: d = 40, m = Int(0.75 * 60) = 45, s = (45 - 45) * 60 = 0. The minutes
-        ' and seconds come from the magnitude only, so the sign rides on d.
+        ' and seconds come from the magnitude only, so the sign rides on d, or, when d is 0, on
+        ' the first of m and s that is not 0: -0.5 gives 0, -30, 0.
         d = Fix(degree)
         m = Int((Math.Abs(degree) - Math.Abs(d)) * 60)
         s = ((Math.Abs(degree) - Math.Abs(d)) * 60 - m) * 60
+        If d = 0 And degree < 0 And m <> 0 Then
+            m = -m
+        ElseIf d = 0 And degree < 0 Then
+            s = -s
+        End If
 
     End Sub
 
@@ -155,10 +161,10 @@ Public Class MainForm
 
     Private Function GetDegreeValueFromDMS(ByVal d As Double, ByVal m As Double, ByVal s As Double) As Double
 
-        ' The sign is carried by d alone, and m and s add to its magnitude. Example: d = -74, m =
-        ' 15, s = 0 gives -74.25. When d is 0 the result is always positive.
-        If (d < 0) Then
-            Return -(Math.Abs(d) + m / 60 + s / 3600)
+        ' A sign on any of d, m and s makes the value negative, built from their magnitudes.
+        ' Example: d = -74, m = 15, s = 0 gives -74.25, and d = 0, m = -30, s = 0 gives -0.5.
+        If (d < 0 Or m < 0 Or s < 0) Then
+            Return -(Math.Abs(d) + Math.Abs(m) / 60 + Math.Abs(s) / 3600)
         Else
             Return d + m / 60 + s / 3600
         End If

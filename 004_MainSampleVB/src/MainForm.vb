@@ -94,12 +94,18 @@ Public Class MainForm
 
     ''' <summary>
     ''' d keeps the sign of the input, while m and s come from its magnitude. For example, 40.7028
-    ''' gives d=40, m=Int(42.168)=42 and s=10.08.
+    ''' gives d=40, m=Int(42.168)=42 and s=10.08. When d is 0, the sign rides on the first of m
+    ''' and s that is not 0: -0.5 gives 0, -30, 0.
     ''' </summary>
     Private Sub GetDMSValueFromDegree(ByVal degree As Double, ByRef d As Double, ByRef m As Double, ByRef s As Double)
         d = Fix(degree)
         m = Int((Math.Abs(degree) - Math.Abs(d)) * 60)
         s = ((Math.Abs(degree) - Math.Abs(d)) * 60 - m) * 60
+        If d = 0 And degree < 0 And m <> 0 Then
+            m = -m
+        ElseIf d = 0 And degree < 0 Then
+            s = -s
+        End If
     End Sub
 
     ''' <summary>
@@ -148,12 +154,13 @@ Public Class MainForm
     End Function
 
     ''' <summary>
-    ''' Only the sign of d decides the result's sign; minutes and seconds always add to the
-    ''' magnitude. For example, (-74, 14, 0.96) gives -(74 + 0.23333 + 0.00027) = -74.2336.
+    ''' A sign on any of d, m and s makes the result negative, built from their magnitudes. For
+    ''' example, (-74, 14, 0.96) gives -(74 + 0.23333 + 0.00027) = -74.2336, and (0, -30, 0)
+    ''' gives -0.5.
     ''' </summary>
     Private Function GetDegreeValueFromDMS(ByVal d As Double, ByVal m As Double, ByVal s As Double) As Double
-        If d < 0 Then
-            Return -(Math.Abs(d) + m / 60 + s / 3600)
+        If d < 0 Or m < 0 Or s < 0 Then
+            Return -(Math.Abs(d) + Math.Abs(m) / 60 + Math.Abs(s) / 3600)
         Else
             Return d + m / 60 + s / 3600
         End If

@@ -213,12 +213,18 @@ Partial Public Class MainForm
 
     ''' <summary>
     ''' Example for 40.7028: d = 40, m = Int(0.7028 × 60) = Int(42.168) = 42, s = (42.168 − 42) × 60
-    ''' = 10.08.
+    ''' = 10.08. When d is 0, the sign rides on the first of m and s that is not 0: −0.5 gives 0,
+    ''' −30, 0.
     ''' </summary>
     Private Sub GetDMSValueFromDegree(ByVal degree As Double, ByRef d As Double, ByRef m As Double, ByRef s As Double)
         d = Fix(degree)
         m = Int((Math.Abs(CDbl(degree)) - Math.Abs(CDbl(d))) * 60)
         s = ((Math.Abs(CDbl(degree)) - Math.Abs(CDbl(d))) * 60 - CDbl(m)) * 60
+        If d = 0 And degree < 0 And m <> 0 Then
+            m = -m
+        ElseIf d = 0 And degree < 0 Then
+            s = -s
+        End If
     End Sub
 
     Private Function GetBLRect() As MapViewSDK.Core.BLRect
@@ -266,12 +272,12 @@ Partial Public Class MainForm
     End Function
 
     ''' <summary>
-    ''' The sign is carried by d alone, and m and s are always added to its magnitude. Example: −74,
-    ''' 14, 0.96 gives −(74 + 0.23333 + 0.00027) = −74.2336.
+    ''' A sign on any of d, m and s makes the value negative, built from their magnitudes. Example:
+    ''' −74, 14, 0.96 gives −(74 + 0.23333 + 0.00027) = −74.2336, and 0, −30, 0 gives −0.5.
     ''' </summary>
     Private Function GetDegreeValueFromDMS(ByVal d As Double, ByVal m As Double, ByVal s As Double) As Double
-        If d < 0.0 Then
-            Return -(Math.Abs(d) + m / 60 + s / 3600)
+        If d < 0.0 Or m < 0.0 Or s < 0.0 Then
+            Return -(Math.Abs(d) + Math.Abs(m) / 60 + Math.Abs(s) / 3600)
         Else
             Return d + m / 60 + s / 3600
         End If

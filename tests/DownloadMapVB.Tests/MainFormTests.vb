@@ -46,12 +46,17 @@ Public Class MainFormTests
     <Fact>
     Public Sub DegreesAndDmsCarryTheAreaOverBothWays()
         Choose("radioDMS")
-        Assert.Equal(New String() {"-74", "15", "0"}, {"txtLTLonD", "txtLTLonM", "txtLTLonS"}.Select(Function(name) FindControl(Of TextBox)(name).Text))
-        Assert.Equal(New String() {"40", "45", "0"}, {"txtLTLatD", "txtLTLatM", "txtLTLatS"}.Select(Function(name) FindControl(Of TextBox)(name).Text))
+        Assert.Equal(New String() {"-74", "15", "0"}, Texts("txtLTLonD", "txtLTLonM", "txtLTLonS"))
+        Assert.Equal(New String() {"40", "45", "0"}, Texts("txtLTLatD", "txtLTLatM", "txtLTLatS"))
 
         FindControl(Of TextBox)("txtRBLatM").Text = "30"
         Choose("radioDegree")
         AssertDegrees(-74.25, 40.75, -74.0, 40.5)
+        SetArea("-0.5", "51.625", "0.25", "51.375")
+        Choose("radioDMS")
+        Assert.Equal(New String() {"0", "-30", "0"}, Texts("txtLTLonD", "txtLTLonM", "txtLTLonS"))
+        Choose("radioDegree")
+        AssertDegrees(-0.5, 51.625, 0.25, 51.375)
     End Sub
 
     <Fact>

@@ -157,6 +157,14 @@ namespace DrawMark.Tests
             Assert.Equal(40.7028, Field("txtLTLat"), 9);
             Assert.Equal(-74.0036, Field("txtRBLon"), 9);
             Assert.Equal(40.7008, Field("txtRBLat"), 9);
+
+            SetArea("-0.5", "51.625", "0.25", "51.375");
+            Get<RadioButton>("radioDMS").PerformClick();
+            FormDriver.Pump();
+            Assert.Equal(new[] { "0", "-30", "0" }, new[] { "txtLTLonD", "txtLTLonM", "txtLTLonS" }.Select(name => Get<TextBox>(name).Text));
+            Get<RadioButton>("radioDegree").PerformClick();
+            FormDriver.Pump();
+            Assert.Equal(-0.5, Field("txtLTLon"), 9);
         }
 
         [Fact]

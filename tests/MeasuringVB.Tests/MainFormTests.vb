@@ -44,11 +44,16 @@ Public Class MainFormTests
     <Fact>
     Public Sub DegreesAndDmsCarryTheAreaOverBothWays()
         Choose("radioDMS")
-        Assert.Equal(New String() {"-74", "14", "40", "42"}, {"txtLTLonD", "txtLTLonM", "txtLTLatD", "txtLTLatM"}.Select(Function(name) FindControl(Of TextBox)(name).Text))
+        Assert.Equal(New String() {"-74", "14", "40", "42"}, Texts("txtLTLonD", "txtLTLonM", "txtLTLatD", "txtLTLatM"))
 
         FindControl(Of TextBox)("txtLTLatD").Text = "41"
         Choose("radioDegree")
         AssertDegrees(-74.2336, 41.7028, -74.0036, 40.7008)
+        SetArea("-0.5", "51.625", "0.25", "51.375")
+        Choose("radioDMS")
+        Assert.Equal(New String() {"0", "-30", "0"}, Texts("txtLTLonD", "txtLTLonM", "txtLTLonS"))
+        Choose("radioDegree")
+        AssertDegrees(-0.5, 51.625, 0.25, 51.375)
     End Sub
 
     <Fact>
