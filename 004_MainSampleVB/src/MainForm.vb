@@ -284,8 +284,9 @@ Public Class MainForm
 
         ' Skips the percent when nothing is pending, which also avoids dividing by zero.
         If (m_iDownloadFileCnt > 0) Then
-            ' Percent of the pending tiles received. For example, 3 of 12 gives 25.
-            Dim downloadProcess As Int32 = CInt(m_iHasDownloadFileCnt * 100 / m_iDownloadFileCnt)
+            ' Percent of the pending tiles received, rounded down, so it reaches 100 only when all
+            ' have arrived. For example, 3 of 12 gives 25, and 203 of 204 gives 99.
+            Dim downloadProcess As Int32 = m_iHasDownloadFileCnt * 100 \ m_iDownloadFileCnt
             Me.labelDownloading.Text = "Downloading " + downloadProcess.ToString + "%"
             ' A complete batch hides the indicator and clears both counters so the next batch
             ' starts from zero.

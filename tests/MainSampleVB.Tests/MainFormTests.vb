@@ -10,6 +10,15 @@ Public Class MainFormTests
         Return FindControl(Of Label)("labelPos").Text
     End Function
 
+    ''' <summary>Waits, up to 20 s, for the download label to hide, then a moment for late tiles.</summary>
+    Private Sub WaitForDownloads()
+        Dim stopwatch As Stopwatch = Stopwatch.StartNew()
+        While FindControl(Of Label)("labelDownloading").Visible AndAlso stopwatch.ElapsedMilliseconds < 20000
+            FormDriver.Pump(100)
+        End While
+        FormDriver.Pump(500)
+    End Sub
+
     <Fact>
     Public Sub StartShowsTheLicenceRefusalAndDrawsTheDefaultArea()
         Assert.Equal("User Status: Service time out", FindControl(Of Label)("labelUserStatus").Text)
@@ -129,10 +138,7 @@ Public Class MainFormTests
         FindControl(Of CheckBox)("checkAsynchronous").Checked = True
         Dim background As String = FormDriver.NewFolder()
         PickMapFolder(background)
-        Dim stopwatch As Stopwatch = Stopwatch.StartNew()
-        While label.Visible AndAlso stopwatch.ElapsedMilliseconds < 20000
-            FormDriver.Pump(100)
-        End While
+        WaitForDownloads()
 
         Dim tiles As Integer = IO.Directory.GetFiles(background).Length
         Assert.True(tiles > 1)
@@ -147,6 +153,21 @@ Public Class MainFormTests
         PickMapFolder(empty)
         Assert.Empty(IO.Directory.GetFiles(empty))
         Assert.Equal(Map().BackColor.ToArgb(), Centre().ToArgb())
+    End Sub
+
+    <Fact>
+    Public Sub EachBackgroundBatchHidesTheIndicatorOnlyWhenAllItsTilesHaveArrived()
+        FindControl(Of CheckBox)("checkAsynchronous").Checked = True
+        PickMapFolder(FormDriver.NewFolder())
+        WaitForDownloads()
+        FindControl(Of ComboBox)("comboMapKind").SelectedIndex = 2
+        For Each area As String() In {New String() {"20", "48", "20.3", "45"}, New String() {"10.01", "45.010002", "10.010001", "45.010001"}}
+            SetArea(area)
+            Click("btnDraw")
+            WaitForDownloads()
+            Assert.False(FindControl(Of Label)("labelDownloading").Visible)
+            Assert.False(FindControl(Of PictureBox)("pictureWait").Visible)
+        Next
     End Sub
 
     <Fact>
