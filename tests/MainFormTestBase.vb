@@ -71,6 +71,18 @@ Public MustInherit Class MainFormTestBase(Of TForm As {Form, New})
     End Function
 
     ''' <summary>
+    ''' Asserts that a longitude between -1 and 0 keeps its sign in DMS, on the minutes, and comes
+    ''' back to degrees unchanged.
+    ''' </summary>
+    Protected Sub AssertASignBelowOneDegreeCarriesOverBothWays()
+        SetArea("-0.5", "51.625", "0.25", "51.375")
+        Choose("radioDMS")
+        Assert.Equal(New String() {"0", "-30", "0"}, Texts("txtLTLonD", "txtLTLonM", "txtLTLonS"))
+        Choose("radioDegree")
+        AssertDegrees(-0.5, 51.625, 0.25, 51.375)
+    End Sub
+
+    ''' <summary>
     ''' Types text into a field of the DMS panel and leaves it for another control; returns what the
     ''' box that this brings up says, after answering it.
     ''' </summary>

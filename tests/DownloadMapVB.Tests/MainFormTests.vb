@@ -52,11 +52,7 @@ Public Class MainFormTests
         FindControl(Of TextBox)("txtRBLatM").Text = "30"
         Choose("radioDegree")
         AssertDegrees(-74.25, 40.75, -74.0, 40.5)
-        SetArea("-0.5", "51.625", "0.25", "51.375")
-        Choose("radioDMS")
-        Assert.Equal(New String() {"0", "-30", "0"}, Texts("txtLTLonD", "txtLTLonM", "txtLTLonS"))
-        Choose("radioDegree")
-        AssertDegrees(-0.5, 51.625, 0.25, 51.375)
+        AssertASignBelowOneDegreeCarriesOverBothWays()
     End Sub
 
     <Fact>

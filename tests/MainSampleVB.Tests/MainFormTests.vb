@@ -55,11 +55,7 @@ Public Class MainFormTests
         FindControl(Of TextBox)("txtRBLonS").Text = "0"
         Choose("radioDegree")
         AssertDegrees(-74.2336, 40.7028, -74.0, 40.7008)
-        SetArea("-0.5", "51.625", "0.25", "51.375")
-        Choose("radioDMS")
-        Assert.Equal(New String() {"0", "-30", "0"}, Texts("txtLTLonD", "txtLTLonM", "txtLTLonS"))
-        Choose("radioDegree")
-        AssertDegrees(-0.5, 51.625, 0.25, 51.375)
+        AssertASignBelowOneDegreeCarriesOverBothWays()
     End Sub
 
     <Fact>
