@@ -316,10 +316,7 @@ namespace DrawMark
         {
             // 添加追加显示数据
             ListViewItem item = new ListViewItem(txtMarkLon.Text.Trim());
-            // The row is added before the text is parsed. If parsing throws, the list view gains a
-            // row with no matching mark, and later deletes by index no longer line up.
             item.SubItems.Add(txtMarkLat.Text.Trim());
-            listView1.Items.Add(item);
 
             // 取插入的数据
             double longitude = double.Parse(this.txtMarkLon.Text.Trim());
@@ -340,12 +337,19 @@ namespace DrawMark
                 // because the selected index is cast directly to that enum.
                 mark.ImageDrawType = (MarkImageDrawType)this.comboBoxDrawType.SelectedIndex;
                 // A clone is stored so the mark keeps its own bitmap when picPreview.Image is
-                // replaced later. This assumes an image has already been chosen.
+                // replaced later. With no image chosen, nothing is added.
+                if (this.picPreview.Image == null)
+                {
+                    return;
+                }
                 mark.MarkImage = (Bitmap)this.picPreview.Image.Clone();
             }
             
             // 添加
             m_IMapView.MapViewMarkList.Add(mark);
+            // The row is added with its mark, after the text has parsed, so that rows and marks
+            // keep the same indexes for delete.
+            listView1.Items.Add(item);
         }
 
         /// <summary>
@@ -412,8 +416,14 @@ namespace DrawMark
                 try
                 {
                     // A file that cannot be loaded clears the preview, so Add with no image
-                    // selected has nothing to clone.
+                    // selected has nothing to clone. The picture it replaces is let go, and with
+                    // it its file.
+                    Image old = this.picPreview.Image;
                     this.picPreview.Image = new Bitmap(dlg.FileName);
+                    if (old != null)
+                    {
+                        old.Dispose();
+                    }
                 }
                 catch (Exception ex)
                 {
@@ -466,6 +476,7 @@ namespace DrawMark
                 {
                     Console.WriteLine(ex.Message);
                 }
+                g.Dispose();
             }
         }
 

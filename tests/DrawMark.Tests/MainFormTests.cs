@@ -225,6 +225,8 @@ namespace DrawMark.Tests
                 picture.Save(file, System.Drawing.Imaging.ImageFormat.Bmp);
             }
             Get<CheckBox>("checkSysIcon").Checked = false;
+            Click("btnAddMark");
+            Assert.Empty(Get<ListView>("listView1").Items);
             FormDriver.Answer(() => Click("btnSelImageFile"), dialog => FormDriver.PickFile(dialog, file));
             Assert.NotNull(Get<PictureBox>("picPreview").Image);
 
@@ -254,6 +256,7 @@ namespace DrawMark.Tests
         [Fact]
         public void DeleteRemovesTheSelectedRowAndItsPinAndSelectsTheNextRow()
         {
+            Record.Exception(() => AddPin("west", "40.7018"));
             AddPin("-74.20", "40.7018");
             AddPin("-74.12", "40.7018");
             AddPin("-74.04", "40.7018");
