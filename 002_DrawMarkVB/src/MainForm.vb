@@ -38,6 +38,7 @@ Public Partial Class MainForm
             Catch exp As Exception
                 Console.WriteLine(exp.Message)
             End Try
+            g.Dispose()
         End If
     End Sub
     Private Sub SetBLRect(ByVal rect As BLRect)
@@ -266,7 +267,10 @@ Public Partial Class MainForm
         Dim res As DialogResult = dlg.ShowDialog(Me)
         If res = DialogResult.OK Then
             Try
+                ' The picture that this replaces is let go, and with it its file.
+                Dim old As Image = Me.picPreview.Image
                 Me.picPreview.Image = New Bitmap(dlg.FileName)
+                If IsNothing(old) = False Then old.Dispose()
             Catch exp As Exception
                 MessageBox.Show(Me, exp.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.picPreview.Image = Nothing
@@ -320,7 +324,6 @@ Public Partial Class MainForm
     Private Sub btnAddMark_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAddMark.Click
         Dim lvItem As New ListViewItem(txtMarkLon.Text.Trim())
         lvItem.SubItems.Add(txtMarkLat.Text.Trim())
-        listView1.Items.Add(lvItem)
         Dim lon As Double = Double.Parse(txtMarkLon.Text.Trim())
         Dim lat As Double = Double.Parse(txtMarkLat.Text.Trim())
         Dim pt As New BLPoint(lon, lat)
@@ -336,10 +339,14 @@ Public Partial Class MainForm
             ' in comboBoxDrawType must match that enum's values.
             mark.ImageDrawType = CType(comboBoxDrawType.SelectedIndex, MarkImageDrawType)
             ' A clone is stored, so the mark holds its own bitmap, apart from the one shown in
-            ' picPreview.
+            ' picPreview. With no image chosen, nothing is added.
+            If IsNothing(picPreview.Image) Then Exit Sub
             mark.MarkImage = CType(picPreview.Image.Clone(), Bitmap)
         End If
         m_IMapView.MapViewMarkList.Add(mark)
+        ' The row is added with its mark, after the text has parsed, so that rows and marks keep
+        ' the same indexes for delete.
+        listView1.Items.Add(lvItem)
     End Sub
     Private Sub btnDel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDel.Click
         If listView1.Items.Count > 0 And listView1.SelectedIndices.Count > 0 Then

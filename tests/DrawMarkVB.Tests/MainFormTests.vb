@@ -130,6 +130,8 @@ Public Class MainFormTests
             picture.Save(file, Imaging.ImageFormat.Bmp)
         End Using
         FindControl(Of CheckBox)("checkSysIcon").Checked = False
+        Click("btnAddMark")
+        Assert.Empty(FindControl(Of ListView)("listView1").Items)
         FormDriver.Answer(Sub() Click("btnSelImageFile"), Sub(dialog) FormDriver.PickFile(dialog, file))
         Assert.NotNull(FindControl(Of PictureBox)("picPreview").Image)
 
@@ -155,6 +157,7 @@ Public Class MainFormTests
 
     <Fact>
     Public Sub DeleteRemovesTheSelectedRowAndItsMarkAndSelectsTheNextRow()
+        Record.Exception(Sub() AddMark("west", "40.7018"))
         AddMark("-74.20", "40.7018")
         AddMark("-74.12", "40.7018")
         AddMark("-74.04", "40.7018")
