@@ -45,6 +45,7 @@ Public Class MainForm
             Catch ex As System.Exception
                 System.Console.WriteLine(ex.Message)
             End Try
+            g.Dispose()
         End If
 
     End Sub
