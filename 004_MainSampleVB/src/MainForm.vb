@@ -54,6 +54,7 @@ Public Class MainForm
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
             End Try
+            g.Dispose()
         End If
     End Sub
 
