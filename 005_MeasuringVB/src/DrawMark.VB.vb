@@ -109,6 +109,7 @@ Partial Public Class MainForm
             ' The device context goes back even when a gdi32 call fails: one left out makes the
             ' Graphics fail when it is finalized, which ends the program.
             graphics.ReleaseHdc(hdc)
+            graphics.Dispose()
         End Try
 
     End Sub
@@ -146,6 +147,7 @@ Partial Public Class MainForm
             ' The device context goes back even when a gdi32 call fails: one left out makes the
             ' Graphics fail when it is finalized, which ends the program.
             graphics.ReleaseHdc(hdc)
+            graphics.Dispose()
         End Try
     End Sub
 
@@ -168,6 +170,7 @@ Partial Public Class MainForm
             Catch exc As Exception
                 Console.WriteLine(exc.Message)
             End Try
+            gs.Dispose()
         End If
     End Sub
 
@@ -353,7 +356,7 @@ Partial Public Class MainForm
 
         ' One temporary path is shared by both measuring cursors and is overwritten each time a
         ' measurement starts.
-        m_sCursorFile = System.IO.Path.GetTempFileName() + ".cur"
+        m_sCursorFile = System.IO.Path.Combine(System.IO.Path.GetTempPath(), System.IO.Path.GetRandomFileName() + ".cur")
 
     End Sub
 
@@ -414,6 +417,7 @@ Partial Public Class MainForm
                 System.IO.File.Delete(m_sCursorFile)
             End If
         Catch exc As Exception
+        Finally
             m_IMapView.Dispose()
             m_IMapView = Nothing
         End Try
