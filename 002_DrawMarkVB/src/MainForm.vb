@@ -137,7 +137,7 @@ Public Partial Class MainForm
         If d < 0 Or m < 0 Or s < 0 Then
             Return -(Math.Abs(d) + Math.Abs(m) / 60 + Math.Abs(s) / 3600)
         Else
-            Return (d + CDbl(m) / 60 + CDbl(s) / 3600)
+            Return (d + m / 60 + s / 3600)
         End If
     End Function
 
@@ -240,7 +240,7 @@ Public Partial Class MainForm
                                                                                                                         txtMarkLon.Validating,
                                                                                                                         txtMarkLat.Validating
         Try
-            Dim value As Double = Double.Parse(sender.Text.Trim())
+            Double.Parse(sender.Text.Trim())
         Catch exp As Exception
             MessageBox.Show(Me, "Invalid value", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             sender.Focus()

@@ -298,7 +298,7 @@ Public Class MainForm
         ' This only checks that the text parses as a Double. e.Cancel is not set; the field is
         ' refocused and its text selected instead.
         Try
-            Dim d As Double = Double.Parse(sender.Text.Trim())
+            Double.Parse(sender.Text.Trim())
         Catch ex As System.Exception
             System.Windows.Forms.MessageBox.Show(Me, "Invalid value", Me.Text, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             sender.Focus()

@@ -81,13 +81,11 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub DrawSelPolyline(ByVal bRubber As Boolean, ByVal pList As List(Of Point))
-        Dim hPen As IntPtr = IntPtr.Zero
-        Dim hPenOld As IntPtr = IntPtr.Zero
         Dim graphics As Graphics = panelMapView.CreateGraphics()
         Dim hdc As IntPtr = graphics.GetHdc()
         Try
             If bRubber Then
-                Dim R2 As Integer = SetROP2(hdc, R2_XORPEN)
+                SetROP2(hdc, R2_XORPEN)
             End If
 
             ' Polyline takes an array, so the list is copied. Every point is drawn as a vertex in
@@ -115,14 +113,11 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub DrawSelPolygon(ByVal bRubber As Boolean, ByVal pList As List(Of Point))
-        Dim hPen As IntPtr = IntPtr.Zero
-        Dim hPenOld As IntPtr = IntPtr.Zero
-
         Dim graphics As Graphics = panelMapView.CreateGraphics()
         Dim hdc As IntPtr = graphics.GetHdc()
         Try
             If bRubber Then
-                Dim R2 As Integer = SetROP2(hdc, R2_XORPEN)
+                SetROP2(hdc, R2_XORPEN)
             End If
 
             ' The array is one longer than the list, so the first point can be repeated at the end
@@ -221,8 +216,8 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub GetDMSValueFromDegree(ByVal degree As Double, ByRef d As Double, ByRef m As Double, ByRef s As Double)
         d = Fix(degree)
-        m = Int((Math.Abs(CDbl(degree)) - Math.Abs(CDbl(d))) * 60)
-        s = ((Math.Abs(CDbl(degree)) - Math.Abs(CDbl(d))) * 60 - CDbl(m)) * 60
+        m = Int((Math.Abs(degree) - Math.Abs(d)) * 60)
+        s = ((Math.Abs(degree) - Math.Abs(d)) * 60 - m) * 60
         If d = 0 And degree < 0 And m <> 0 Then
             m = -m
         ElseIf d = 0 And degree < 0 Then
@@ -453,7 +448,7 @@ Partial Public Class MainForm
         Try
             ' Only checks that the text parses as a Double. The ranges in the tooltips are not
             ' enforced here. e.Cancel is left unset, and focus is pulled back by hand.
-            Dim d As Double = Double.Parse(sender.Text.Trim())
+            Double.Parse(sender.Text.Trim())
         Catch exc As Exception
             MessageBox.Show(Me, "Invalid value", Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             sender.Focus()
